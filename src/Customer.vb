@@ -1,7 +1,7 @@
 Imports DAL.AcessoDB
 
 ''' <summary>
-''' One row of Customers; Region and Fax become "Não Informado" when the column is null.
+''' One row of Customers; every column but CustomerID and CompanyName becomes "Não Informado" when it is null.
 ''' </summary>
 Public Class Customer
 

@@ -29,16 +29,16 @@ Public Class CustomerBLL
                 novo.CustomerID = tabela.Rows(0)(0)
 
                 novo.CompanyName = tabela.Rows(0)(1)
-                novo.ContactName = tabela.Rows(0)(2)
-                novo.ContactTitle = tabela.Rows(0)(3)
-                novo.Address = tabela.Rows(0)(4)
-                novo.City = tabela.Rows(0)(5)
+                novo.ContactName = IIf(IsDBNull(tabela.Rows(0)(2)), "Não Informado", tabela.Rows(0)(2))
+                novo.ContactTitle = IIf(IsDBNull(tabela.Rows(0)(3)), "Não Informado", tabela.Rows(0)(3))
+                novo.Address = IIf(IsDBNull(tabela.Rows(0)(4)), "Não Informado", tabela.Rows(0)(4))
+                novo.City = IIf(IsDBNull(tabela.Rows(0)(5)), "Não Informado", tabela.Rows(0)(5))
                 ' The null check puts the placeholder in place of DBNull, which cannot be stored
                 ' in a String property.
                 novo.Region = IIf(IsDBNull(tabela.Rows(0)(6)), "Não Informado", tabela.Rows(0)(6))
-                novo.PostalCode = tabela.Rows(0)(7)
-                novo.Country = tabela.Rows(0)(8)
-                novo.Phone = tabela.Rows(0)(9)
+                novo.PostalCode = IIf(IsDBNull(tabela.Rows(0)(7)), "Não Informado", tabela.Rows(0)(7))
+                novo.Country = IIf(IsDBNull(tabela.Rows(0)(8)), "Não Informado", tabela.Rows(0)(8))
+                novo.Phone = IIf(IsDBNull(tabela.Rows(0)(9)), "Não Informado", tabela.Rows(0)(9))
                 novo.Fax = IIf(IsDBNull(tabela.Rows(0)(10)), "Não Informado", tabela.Rows(0)(10))
 
                 Return novo
@@ -76,14 +76,14 @@ Public Class CustomerBLL
                     ' linha.
                     new_customer.CustomerID = table.Rows(contador)(0)
                     new_customer.CompanyName = table.Rows(contador)(1)
-                    new_customer.ContactName = table.Rows(contador)(2)
-                    new_customer.ContactTitle = table.Rows(contador)(3)
-                    new_customer.Address = table.Rows(contador)(4)
-                    new_customer.City = table.Rows(contador)(5)
+                    new_customer.ContactName = IIf(IsDBNull(table.Rows(contador)(2)), "Não Informado", table.Rows(contador)(2))
+                    new_customer.ContactTitle = IIf(IsDBNull(table.Rows(contador)(3)), "Não Informado", table.Rows(contador)(3))
+                    new_customer.Address = IIf(IsDBNull(table.Rows(contador)(4)), "Não Informado", table.Rows(contador)(4))
+                    new_customer.City = IIf(IsDBNull(table.Rows(contador)(5)), "Não Informado", table.Rows(contador)(5))
                     new_customer.Region = IIf(IsDBNull(table.Rows(contador)(6)), "Não Informado", table.Rows(contador)(6))
-                    new_customer.PostalCode = table.Rows(contador)(7)
-                    new_customer.Country = table.Rows(contador)(8)
-                    new_customer.Phone = table.Rows(contador)(9)
+                    new_customer.PostalCode = IIf(IsDBNull(table.Rows(contador)(7)), "Não Informado", table.Rows(contador)(7))
+                    new_customer.Country = IIf(IsDBNull(table.Rows(contador)(8)), "Não Informado", table.Rows(contador)(8))
+                    new_customer.Phone = IIf(IsDBNull(table.Rows(contador)(9)), "Não Informado", table.Rows(contador)(9))
                     new_customer.Fax = IIf(IsDBNull(table.Rows(contador)(10)), "Não Informado", table.Rows(contador)(10))
 
                     lista.Add(new_customer)

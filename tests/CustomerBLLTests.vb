@@ -38,6 +38,12 @@ Public Class CustomerBLLTests
         Assert.Equal("FIRST", customer.CustomerID)
         Assert.Equal("Ana", customer.ContactName)
         Assert.Equal("84 2222", customer.Fax)
+
+        For Each column In {2, 3, 4, 5, 7, 8, 9}
+            table.Rows(0)(column) = DBNull.Value
+        Next
+        customer = bll.GetCustomer(table)
+        Assert.Equal(Enumerable.Repeat("Não Informado", 7), {customer.ContactName, customer.ContactTitle, customer.Address, customer.City, customer.PostalCode, customer.Country, customer.Phone})
     End Sub
 
     <Fact>
