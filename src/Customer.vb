@@ -1,5 +1,3 @@
-Imports DAL.AcessoDB
-
 ''' <summary>
 ''' One row of Customers; every column but CustomerID and CompanyName becomes "Não Informado" when it is null.
 ''' </summary>
