@@ -9,8 +9,7 @@ Public Class CustomerBLL
             ' Single quotes are doubled so the id stays one string literal, e.g. O'Brien becomes
             ' O''Brien.
             Dim Query As String = "SELECT CustomerID, CompanyName, ContactName, ContactTitle, Address, City, Region, PostalCode, Country, Phone, Fax FROM Customers WHERE CustomerID = '" + Replace(id, "'", "''") + "'"
-            Dim table As New DataTable
-            table = GetDataTable(Query)
+            Dim table As DataTable = GetDataTable(Query)
             ' Returns Nothing when no row matches the id.
             Return GetCustomer(table)
         Catch ex As Exception
@@ -64,7 +63,6 @@ Public Class CustomerBLL
             Dim contador As Integer = 0
             ' "Select *" depends on the table's column order matching positions 0 to 10 below.
             Dim table As DataTable = GetDataTable("Select * from Customers")
-            Dim linhas As Integer = table.Rows.Count
 
 
             If table.Rows.Count > 0 Then
